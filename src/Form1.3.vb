@@ -721,4 +721,264 @@ Partial Public Class Form1
         ModuUygula()
     End Sub
 
+    ' =========================================================================
+    '  GÜN SEÇİMİ VE MOD
+    '  Seçilen grubun ayarları ekrana yazılır; kart, satırlar ve rozetler
+    '  moda ve anons adedine göre yeniden düzenlenir.
+    ' =========================================================================
+    Private Sub GunuSec(ByVal g As Integer)
+        AktifGun = g
+        Dim gun As GunAyar = Gunler(g)
+
+        ' Ekran doldurulurken değişiklik olayları "kaydedilmedi" saymasın
+        Dim o As Boolean = GuncellemeSuruyor
+        GuncellemeSuruyor = True
+        cboAnonsAdet.SelectedIndex = Kirp(gun.AnonsAdet, 0, MAX_ANONS_ADET)
+        For s As Integer = 1 To MAX_ANONS_ADET
+            SaatKutulari(s).Text = gun.SaatMetni(s)
+            SaatKutulari(s).BackColor = Color.White
+            AnonsKutulari(s).SelectedIndex = Kirp(gun.Anons(s), 0, AnonsListesi.ANONS_SAYISI - 1)
+        Next
+        GuncellemeSuruyor = o
+
+        lblGunBaslik.Text = gun.Ad
+        lblGunAlt.Text = gun.Aciklama
+
+        ' Seçili grubun düğmesi mavi zemin üstünde beyaz yazılı, diğerleri pasif
+        For i As Integer = 0 To GUN_SAYISI - 1
+            Dim aktif As Boolean = (i = g)
+            GunButonlari(i).BackColor = If(aktif, RENK_VURGU, RENK_YAN_PASIF)
+            GunButonlari(i).FlatAppearance.BorderColor = If(aktif, RENK_VURGU, RENK_GUN_CERCEVE)
+            For Each etiket As Control In GunButonlari(i).Controls
+                etiket.ForeColor = If(aktif, Color.White, RENK_SOLUK)
+            Next
+            If Not aktif Then GunAltEtiketleri(i).ForeColor = RENK_YAZI_PASIF
+        Next
+
+        ModuUygula()
+    End Sub
+
+    Private Sub ModuUygula()
+        pnlSaatler.Visible = Not AnindaModu
+        pnlAninda.Visible = AnindaModu
+        lblAnonsAdetBaslik.Visible = Not AnindaModu
+        pnlAnonsAdetCerceve.Visible = Not AnindaModu
+        If AnindaModu Then
+            lblGunBaslik.Text = "Anında Anons"
+            lblGunAlt.Text = "Acil durum  ·  seçilen anons cihazdan hemen çalınır"
+            pnlGunCubuk.BackColor = RENK_ACIL
+        Else
+            pnlGunCubuk.BackColor = RENK_VURGU
+        End If
+
+        ' Yalnızca 1. satırdan anons adedine kadar olan satırlar görünür
+        Dim adet As Integer = Kirp(cboAnonsAdet.SelectedIndex, 0, MAX_ANONS_ADET)
+        For s As Integer = 1 To MAX_ANONS_ADET
+            SiraEtiketleri(s).Visible = (s <= adet)
+            SaatKutulari(s).Visible = (s <= adet)
+            AnonsKutulari(s).Visible = (s <= adet)
+        Next
+        lblTatil.Visible = (adet = 0)
+        KartiYerlestir()
+
+        ' Aktif grubun rozeti ekrandaki adedi, diğerleri kayıtlı adedi gösterir
+        For i As Integer = 0 To GUN_SAYISI - 1
+            Dim n As Integer = If(i = AktifGun, adet, Gunler(i).AnonsAdet)
+            GunRozetleri(i).Text = If(n = 0, "Yok", n.ToString() & " Anons")
+        Next
+        pnlSaatler.Invalidate()
+    End Sub
+
+    ' =========================================================================
+    '  EKRANDAN AKTİF GRUBA AKTARMA
+    '  Görünen satırlardan biri hatalıysa hiçbir şey aktarılmaz.
+    ' =========================================================================
+    Private Function EkrandanAktifGuneAktar(ByVal uyar As Boolean) As Boolean
+        Dim gun As GunAyar = Gunler(AktifGun)
+        Dim adet As Integer = Kirp(cboAnonsAdet.SelectedIndex, 0, MAX_ANONS_ADET)
+        Dim saat As Integer
+        Dim dakika As Integer
+
+        For s As Integer = 1 To adet
+            If Not SaatCoz(SaatKutulari(s).Text, saat, dakika) Then
+                If uyar Then
+                    MessageBox.Show(Me, s.ToString("D2") & ". satırdaki saat hatalı ya da yarım kalmış." & vbCrLf & vbCrLf & _
+                                    "Saati SS:DD biçiminde yazın (saat 00 – 23, dakika 00 – 59).", _
+                                    "Hatalı Saat", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    SaatKutulari(s).Focus()
+                End If
+                Return False
+            End If
+        Next
+
+        Dim degisti As Boolean = (gun.AnonsAdet <> adet)
+        gun.AnonsAdet = adet
+        For s As Integer = 1 To MAX_ANONS_ADET
+            ' Adedin dışındaki satırlar da saklanır (cihaza gönderilmez); hatalı olanlar eski değerinde kalır
+            If SaatCoz(SaatKutulari(s).Text, saat, dakika) Then
+                degisti = degisti OrElse gun.Saat(s) <> saat OrElse gun.Dakika(s) <> dakika
+                gun.Saat(s) = saat
+                gun.Dakika(s) = dakika
+            End If
+            Dim anons As Integer = Kirp(AnonsKutulari(s).SelectedIndex, 0, AnonsListesi.ANONS_SAYISI - 1)
+            degisti = degisti OrElse gun.Anons(s) <> anons
+            gun.Anons(s) = anons
+        Next
+
+        If degisti Then KirliIsaretle()
+        Return True
+    End Function
+
+    ' "SS:DD" metnini çözer; yarım kalmış ya da sınır dışı saat geçersizdir
+    Private Function SaatCoz(ByVal metin As String, ByRef saat As Integer, ByRef dakika As Integer) As Boolean
+        Dim parca() As String = metin.Split(":"c)
+        If parca.Length <> 2 OrElse parca(0).Trim().Length <> 2 OrElse parca(1).Trim().Length <> 2 Then Return False
+        If Not Integer.TryParse(parca(0), saat) OrElse Not Integer.TryParse(parca(1), dakika) Then Return False
+        Return saat = Kirp(saat, 0, 23) AndAlso dakika = Kirp(dakika, 0, 59)
+    End Function
+
+    ' =========================================================================
+    '  SATIR DÜZENLEME
+    '  Hatalı saat kırmızı, Enter sonraki saate geçer, odaktaki satır
+    '  vurgulanır; her değişiklik "Kaydedilmedi" olarak işaretlenir.
+    ' =========================================================================
+    Private Sub SaatKutusu_Degisti(ByVal sender As Object, ByVal e As EventArgs)
+        If GuncellemeSuruyor Then Return
+        Dim kutu As MaskedTextBox = CType(sender, MaskedTextBox)
+        Dim saat As Integer
+        Dim dakika As Integer
+        ' Tamamlanmış ama hatalı saat hemen, yarım kalmış saat kutudan çıkınca kırmızı olur
+        If SaatCoz(kutu.Text, saat, dakika) Then
+            kutu.BackColor = Color.White
+        ElseIf kutu.MaskCompleted Then
+            kutu.BackColor = Color.FromArgb(254, 226, 226)
+        End If
+        KirliIsaretle()
+    End Sub
+
+    Private Sub SaatKutusu_Leave(ByVal sender As Object, ByVal e As EventArgs)
+        If GuncellemeSuruyor Then Return
+        Dim kutu As MaskedTextBox = CType(sender, MaskedTextBox)
+        Dim saat As Integer
+        Dim dakika As Integer
+        If Not SaatCoz(kutu.Text, saat, dakika) Then kutu.BackColor = Color.FromArgb(254, 226, 226)
+    End Sub
+
+    Private Sub SaatKutusu_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.KeyCode <> Keys.Enter Then Return
+        ' Enter bir sonraki görünen saat kutusuna geçirir
+        e.SuppressKeyPress = True
+        Dim s As Integer = CInt(CType(sender, Control).Tag)
+        If s < Kirp(cboAnonsAdet.SelectedIndex, 0, MAX_ANONS_ADET) Then SaatKutulari(s + 1).Focus()
+    End Sub
+
+    Private Sub AnonsKutusu_Degisti(ByVal sender As Object, ByVal e As EventArgs)
+        If GuncellemeSuruyor Then Return
+        KirliIsaretle()
+    End Sub
+
+    Private Sub Hucre_Enter(ByVal sender As Object, ByVal e As EventArgs)
+        ' Odaktaki satır pnlSaatler_Paint içinde vurgulanır
+        OdakSira = CInt(CType(sender, Control).Tag)
+        pnlSaatler.Invalidate()
+    End Sub
+
+    Private Sub cboAnonsAdet_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboAnonsAdet.SelectedIndexChanged
+        If GuncellemeSuruyor Then Return
+        ModuUygula()
+        KirliIsaretle()
+    End Sub
+
+    Private Sub KirliIsaretle()
+        Kirli = True
+        DurumBildir("● Kaydedilmedi", RENK_UYARI)
+    End Sub
+
+    Private Function Kirp(ByVal deger As Integer, ByVal enAz As Integer, ByVal enCok As Integer) As Integer
+        Return Math.Max(enAz, Math.Min(enCok, deger))
+    End Function
+
+    Private Sub DurumBildir(ByVal metin As String, ByVal renk As Color)
+        lblDurum.Text = metin
+        lblDurum.ForeColor = renk
+    End Sub
+
+    ' =========================================================================
+    '  SAAT VE TARİH
+    '  Başlıktaki saat Timer1 ile her yarım saniyede yenilenir.
+    ' =========================================================================
+    Private Sub SaatiGuncelle()
+        Dim simdi As DateTime = DateTime.Now
+        lblSaat.Text = simdi.ToString("HH:mm:ss")
+        lblTarihGun.Text = simdi.ToString("dddd", New Globalization.CultureInfo("tr-TR")) & "  ·  " & simdi.ToString("dd.MM.yyyy")
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
+        SaatiGuncelle()
+        ' Sonradan takılan bellek de tıklamadan görünsün diye birkaç saniyede bir aranır
+        YenileSayac -= 1
+        If YenileSayac > 0 Then Return
+        YenileSayac = YENILE_GERI_SAYIM
+        If Not IslemSuruyor AndAlso Not UsbKopyaSuruyor Then UsbDurumunuTazele()
+    End Sub
+
+    ' =========================================================================
+    '  ZAMAN PROGRAMI ARAÇLARI
+    '  Anons İsimleri, Saatleri Sırala, Günlere Kopyala ve Vazgeç.
+    ' =========================================================================
+    Private Sub btnIsimler_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnIsimler.Click
+        If IslemSuruyor Then Return
+        Using ef As New AnonsIsimFormu(Isimler)
+            If ef.ShowDialog(Me) <> DialogResult.OK Then Return
+            ' Adlar aynı kaldıysa değişiklik sayılmaz
+            If Isimler.AyniMi(ef.Sonuc) Then Return
+            Isimler = ef.Sonuc
+        End Using
+        AnonsKutulariniTazele()
+        AnindaDugmeleriniTazele()
+        KirliIsaretle()
+    End Sub
+
+    Private Sub btnSirala_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSirala.Click
+        If IslemSuruyor OrElse AnindaModu Then Return
+        If Not EkrandanAktifGuneAktar(True) Then Return
+        Dim gun As GunAyar = Gunler(AktifGun)
+        Dim eski As New GunAyar("", "", "", "")
+        gun.Kopyala(eski)
+        ' Eşit saatler yerinde kalır (OrderBy kararlıdır); anons saatiyle birlikte taşınır
+        Dim sirali() As Integer = Enumerable.Range(1, gun.AnonsAdet).OrderBy(Function(s) eski.Saat(s) * 60 + eski.Dakika(s)).ToArray()
+        For i As Integer = 1 To sirali.Length
+            gun.Saat(i) = eski.Saat(sirali(i - 1))
+            gun.Dakika(i) = eski.Dakika(sirali(i - 1))
+            gun.Anons(i) = eski.Anons(sirali(i - 1))
+        Next
+        GunuSec(AktifGun)
+        If sirali.Where(Function(s, i) s <> i + 1).Any() Then KirliIsaretle()
+    End Sub
+
+    Private Sub btnEsitle_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEsitle.Click
+        If IslemSuruyor OrElse AnindaModu Then Return
+        If Not EkrandanAktifGuneAktar(True) Then Return
+        Using sf As New GunSecimFormu(Gunler, AktifGun, Isimler)
+            If sf.ShowDialog(Me) <> DialogResult.OK OrElse sf.SecilenGunler.Count = 0 Then Return
+            For Each g As Integer In sf.SecilenGunler
+                Gunler(AktifGun).Kopyala(Gunler(g))
+            Next
+        End Using
+        ModuUygula()
+        KirliIsaretle()
+    End Sub
+
+    Private Sub btnVazgec_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnVazgec.Click
+        If IslemSuruyor OrElse AnindaModu Then Return
+        ' En son kaydedilen program ve adlar yeniden okunur
+        IsimleriDosyadanYukle()
+        AyarlariDosyadanYukle()
+        AnonsKutulariniTazele()
+        AnindaDugmeleriniTazele()
+        GunuSec(AktifGun)
+        Kirli = False
+        DurumBildir("Değişiklikler geri alındı", RENK_SOLUK)
+    End Sub
+
 End Class

@@ -13,6 +13,10 @@ Partial Public Class Form1
 
     ' Sabit boyutlar
 
+    Private Sub btnHakkinda_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHakkinda.Click
+        HakkindaGoster()
+    End Sub
+
     ''' <summary>
     ''' "HAKKINDA" penceresini açar. Üstte ortalanmış logo; ardından sürüm ve
     ''' telif bilgisi, teknik destek numarası, "Teknik Destek Merkezi" ile

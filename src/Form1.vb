@@ -217,6 +217,7 @@ Partial Public Class Form1
     Private Const VARSAYILAN_USB_KLASOR As String = "VARSAYILAN_USB"
     Private UsbKopyaSuruyor As Boolean = False
     Private UsbVar As Boolean = False
+    Private UsbKok As String = ""                          'bulunan belleğin kök klasörü
     Private VarsayilanSesVar As Boolean = False
 
     Public Sub New()
