@@ -90,6 +90,15 @@ Friend Module Yardimci
         AnonsKutusu(f, sira).SelectedIndex = anonsBayti
     End Sub
 
+    Friend Function Rozet(f As MelnoZo.Form1, g As Integer) As String
+        Return CType(Alan(f, "GunRozetleri"), Label())(g).Text
+    End Function
+
+    ' Bir pencerenin iç içe bütün denetimleri
+    Friend Function Denetimler(kok As Control) As IEnumerable(Of Control)
+        Return kok.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Denetimler(c)))
+    End Function
+
     Friend Function Kirli(f As MelnoZo.Form1) As Boolean
         Return CBool(Alan(f, "Kirli"))
     End Function
