@@ -869,7 +869,10 @@ Partial Public Class Form1
         ' Enter bir sonraki görünen saat kutusuna geçirir
         e.SuppressKeyPress = True
         Dim s As Integer = CInt(CType(sender, Control).Tag)
-        If s < Kirp(cboAnonsAdet.SelectedIndex, 0, MAX_ANONS_ADET) Then SaatKutulari(s + 1).Focus()
+        If s >= Kirp(cboAnonsAdet.SelectedIndex, 0, MAX_ANONS_ADET) Then Return
+        ' Saat seçili gelir; yazılan rakamlar eskisinin yerine geçer
+        SaatKutulari(s + 1).Focus()
+        SaatKutulari(s + 1).SelectAll()
     End Sub
 
     Private Sub AnonsKutusu_Degisti(ByVal sender As Object, ByVal e As EventArgs)

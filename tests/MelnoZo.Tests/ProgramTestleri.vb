@@ -82,6 +82,7 @@ Public Class ProgramTestleri
         ' Enter bir sonraki görünen saate geçer, sonuncuda kalır
         Cagir(f, "SaatKutusu_KeyDown", SaatKutusu(f, 2), New KeyEventArgs(Keys.Enter))
         Assert.True(SaatKutusu(f, 3).Focused)
+        Assert.Equal(5, SaatKutusu(f, 3).SelectionLength)
         Cagir(f, "SaatKutusu_KeyDown", SaatKutusu(f, 3), New KeyEventArgs(Keys.Enter))
         Assert.True(SaatKutusu(f, 3).Focused)
         Isle()
