@@ -43,6 +43,7 @@ Public Class ProgramTestleri
         f.cboAnonsAdet.SelectedIndex = 11
         Assert.True(SaatKutusu(f, 11).Visible)
         Assert.False(SaatKutusu(f, 12).Visible)
+        Assert.False(AnonsKutusu(f, 12).Visible)
         Assert.False(f.lblTatil.Visible)
         Assert.True(f.pnlKart.Height > bosYukseklik)
         Assert.Equal("11 Anons", Rozet(f, 0))

@@ -6,6 +6,7 @@ Imports System.Reflection
 Friend Module Yardimci
 
     Private Const GIZLI As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Private ReadOnly Bekciler As New Dictionary(Of MelnoZo.Form1, Bekci)
 
     ' Depo kökü: tests/MelnoZo.Tests/bin/Debug/net48 klasöründen beş üst
     Friend ReadOnly Kok As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "..", "..", "..", "..", ".."))
@@ -30,17 +31,21 @@ Friend Module Yardimci
             Directory.CreateDirectory(Path.GetDirectoryName(isaret))
             File.WriteAllText(isaret, "")
         End If
+        Bekciler(f) = New Bekci()
         f.Show()
         Isle()
         Return f
     End Function
 
-    ' Kaydedilmemiş değişiklik sorusuna Hayır denerek kapatır
+    ' Kaydedilmemiş değişiklik sorusuna Hayır denerek kapatır; beklenmeyen pencere açılmış olmamalı
     Friend Sub Kapat(f As MelnoZo.Form1)
         Using New Yanitlayici("Değişiklikler Kaydedilsin mi?", DialogResult.No)
             f.Close()
         End Using
         f.Dispose()
+        Using b As Bekci = Bekciler(f)
+            Assert.Empty(b.Beklenmeyenler)
+        End Using
     End Sub
 
     Friend Sub Isle(Optional ms As Integer = 200)
@@ -127,6 +132,33 @@ Friend Class Yanitlayici
                     Sayi += 1
                     If islem IsNot Nothing Then islem(p)
                     If sonuc <> DialogResult.None Then p.DialogResult = sonuc
+                Next
+            End Sub
+        Zamanlayici.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Zamanlayici.Dispose()
+    End Sub
+
+End Class
+
+' Beklenmeyen modal pencere testi kilitlemesin: 3 saniye açık kalan pencere kapatılır, adı not edilir
+Friend Class Bekci
+    Implements IDisposable
+
+    Private ReadOnly Zamanlayici As New Timer With {.Interval = 250}
+    Private ReadOnly Acilis As New Dictionary(Of Form, Date)
+    Public ReadOnly Beklenmeyenler As New List(Of String)
+
+    Public Sub New()
+        AddHandler Zamanlayici.Tick,
+            Sub()
+                For Each p As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
+                    If Not Acilis.ContainsKey(p) Then Acilis(p) = Date.Now
+                    If (Date.Now - Acilis(p)).TotalSeconds < 3 Then Continue For
+                    Beklenmeyenler.Add(p.Text)
+                    p.DialogResult = DialogResult.Cancel
                 Next
             End Sub
         Zamanlayici.Start()
