@@ -8,6 +8,15 @@ Public Class CihazTestleri
         Isle()
     End Sub
 
+    ' Düğmeye basar, cihaz işleminin bitmesini ve başlığı verilen sonuç penceresini bekler
+    Private Shared Sub IslemYap(f As MelnoZo.Form1, dugme As Button, sonucBasligi As String)
+        Using y As New Yanitlayici(sonucBasligi, DialogResult.OK)
+            dugme.PerformClick()
+            IslemBitsin(f)
+            Assert.True(Bekle(Function() y.Sayi = 1), sonucBasligi & " gösterilmedi")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CihazaYukle_ProgramiVeSaatiYazar_CihazdanOku_GeriGetirir()
         Using cihaz As New Cihaz()
@@ -20,11 +29,7 @@ Public Class CihazTestleri
             f.CUMA_BT.PerformClick()
             f.cboAnonsAdet.SelectedIndex = 1
             SatirYaz(f, 1, "13:05", 17)
-            Using y As New Yanitlayici("Yükleme Tamamlandı", DialogResult.OK)
-                f.btnYukle.PerformClick()
-                IslemBitsin(f)
-                Assert.True(Bekle(Function() y.Sayi = 1))
-            End Using
+            IslemYap(f, f.btnYukle, "Yükleme Tamamlandı")
             Assert.False(Kirli(f))
             Assert.True(File.Exists(Path.Combine(klasor, "CUMA.txt")))
             Assert.Contains("Hafta İçi: 2 anons  08:30 → 01, 12:15 → 05", cihaz.Cikti)
@@ -34,11 +39,7 @@ Public Class CihazTestleri
 
             ' Boş kayıt klasörüyle yeniden açılan program cihazdan okur; okunan kaydedilmemiştir
             f = FormuAc()
-            Using y As New Yanitlayici("Okuma Tamamlandı", DialogResult.OK)
-                f.btnOku.PerformClick()
-                IslemBitsin(f)
-                Assert.True(Bekle(Function() y.Sayi = 1))
-            End Using
+            IslemYap(f, f.btnOku, "Okuma Tamamlandı")
             Assert.True(Kirli(f))
             Assert.Equal("08:30", SaatKutusu(f, 1).Text)
             Assert.Equal(4, AnonsKutusu(f, 2).SelectedIndex)
@@ -54,11 +55,7 @@ Public Class CihazTestleri
             Dim klasor As String = YeniKlasor()
             File.WriteAllLines(Path.Combine(klasor, "HAFTAICI.txt"), {"1", "7,45,2"})
             Dim f = FormuAc(klasor)
-            Using y As New Yanitlayici("Cihaz Hafızası Boş", DialogResult.OK)
-                f.btnOku.PerformClick()
-                IslemBitsin(f)
-                Assert.True(Bekle(Function() y.Sayi = 1))
-            End Using
+            IslemYap(f, f.btnOku, "Cihaz Hafızası Boş")
             Assert.False(Kirli(f))
             Assert.Equal("07:45", SaatKutusu(f, 1).Text)
             Assert.Equal(1, Gun(f, 0).AnonsAdet)
@@ -125,11 +122,7 @@ Public Class CihazTestleri
         Using New Cihaz("-c ""import os, cihaz" & vbLf & "a, y = cihaz.pty_ac('/dev/ttyUSB0')" & vbLf & "print('Cihaz hazır')" & vbLf &
                         "while True: os.write(a, bytes([os.read(a, 1)[0] ^ 1]))""")
             Dim f = FormuAc()
-            Using y As New Yanitlayici("Bağlantı Hatası", DialogResult.OK)
-                f.btnOku.PerformClick()
-                IslemBitsin(f)
-                Assert.True(Bekle(Function() y.Sayi = 1))
-            End Using
+            IslemYap(f, f.btnOku, "Bağlantı Hatası")
             Kapat(f)
         End Using
 
@@ -140,11 +133,7 @@ Public Class CihazTestleri
             hafiza(1) = 25
             File.WriteAllBytes(cihaz.Hafiza, hafiza)
             Dim f = FormuAc()
-            Using y As New Yanitlayici("Bağlantı Hatası", DialogResult.OK)
-                f.btnOku.PerformClick()
-                IslemBitsin(f)
-                Assert.True(Bekle(Function() y.Sayi = 1))
-            End Using
+            IslemYap(f, f.btnOku, "Bağlantı Hatası")
             Assert.False(Kirli(f))
             Assert.Equal(0, f.cboAnonsAdet.SelectedIndex)
 
