@@ -931,11 +931,11 @@ Partial Public Class Form1
     ' =========================================================================
     Private Sub btnIsimler_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnIsimler.Click
         If IslemSuruyor Then Return
-        Using ef As New AnonsIsimFormu(Isimler)
-            If ef.ShowDialog(Me) <> DialogResult.OK Then Return
+        Using af As New AnonsIsimFormu(Isimler)
+            If af.ShowDialog(Me) <> DialogResult.OK Then Return
             ' Adlar aynı kaldıysa değişiklik sayılmaz
-            If Isimler.AyniMi(ef.Sonuc) Then Return
-            Isimler = ef.Sonuc
+            If Isimler.AyniMi(af.Sonuc) Then Return
+            Isimler = af.Sonuc
         End Using
         AnonsKutulariniTazele()
         AnindaDugmeleriniTazele()
