@@ -851,7 +851,7 @@ Partial Public Class Form1
         If SaatCoz(kutu.Text, saat, dakika) Then
             kutu.BackColor = Color.White
         ElseIf kutu.MaskCompleted Then
-            kutu.BackColor = Color.FromArgb(254, 226, 226)
+            kutu.BackColor = RENK_SAAT_HATA
         End If
         KirliIsaretle()
     End Sub
@@ -861,7 +861,7 @@ Partial Public Class Form1
         Dim kutu As MaskedTextBox = CType(sender, MaskedTextBox)
         Dim saat As Integer
         Dim dakika As Integer
-        If Not SaatCoz(kutu.Text, saat, dakika) Then kutu.BackColor = Color.FromArgb(254, 226, 226)
+        If Not SaatCoz(kutu.Text, saat, dakika) Then kutu.BackColor = RENK_SAAT_HATA
     End Sub
 
     Private Sub SaatKutusu_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)

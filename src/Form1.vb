@@ -115,6 +115,7 @@ Partial Public Class Form1
     Private ReadOnly RENK_SIRA_ZEMIN As Color = Color.FromArgb(226, 232, 240) 'sıra kolonu zemin
     Private ReadOnly RENK_SATIR_ODAK As Color = Color.FromArgb(219, 234, 254) 'yazılan/seçili satır vurgusu
     Private ReadOnly RENK_UYARI As Color = Color.FromArgb(180, 83, 9)        'uyarı rengi
+    Private ReadOnly RENK_SAAT_HATA As Color = Color.FromArgb(254, 226, 226) 'hatalı saat kutusu zemini
 
     ''' <summary>
     ''' The upper bound is GUN_SAYISI - 1, so these arrays hold exactly 4 entries, indices 0 to 3.
