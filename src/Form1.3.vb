@@ -163,10 +163,12 @@ Partial Public Class Form1
         ElseIf sonuc = DialogResult.Yes Then
             Try
                 ' Settings are saved before names. If the first call throws, the second is
-                ' skipped, and in either case the exception is ignored and the form closes.
+                ' skipped; a failed save is shown and the program stays open, so nothing is lost.
                 AyarlariDosyayaKaydet()
                 IsimleriDosyayaKaydet()
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(Me, "Ayarlar kaydedilemedi:" & vbCrLf & vbCrLf & ex.Message, "Kayıt Hatası", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                e.Cancel = True
             End Try
         End If
     End Sub

@@ -137,6 +137,11 @@ Partial Public Class Form1
             ' Leaving the Using block disposes the window and the controls it holds after the
             ' modal loop ends.
             frm.ShowDialog(Me)
+            ' Denetimler yazı tiplerini bırakmaz; bu pencere için yaratılanlar burada bırakılır
+            For Each c As Control In frm.Controls
+                c.Font.Dispose()
+            Next
+            frm.Font.Dispose()
         End Using
     End Sub
 

@@ -107,6 +107,17 @@ Public Class BaslangicTestleri
         Assert.True(f.Visible)
         AlanYaz(f, "IslemSuruyor", False)
 
+        ' Kaydedilemeyen değişiklik kaybolmaz: hata gösterilir, program açık kalır
+        Directory.CreateDirectory(Path.Combine(klasor, "ANS_TEXT.txt"))
+        Using New Yanitlayici("Değişiklikler Kaydedilsin mi?", DialogResult.Yes)
+            Using y As New Yanitlayici("Kayıt Hatası", DialogResult.OK)
+                f.Close()
+                Assert.Equal(1, y.Sayi)
+            End Using
+        End Using
+        Assert.True(f.Visible)
+        Directory.Delete(Path.Combine(klasor, "ANS_TEXT.txt"))
+
         Using New Yanitlayici("Değişiklikler Kaydedilsin mi?", DialogResult.Yes)
             f.Close()
         End Using
