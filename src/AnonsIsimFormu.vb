@@ -103,7 +103,7 @@ Friend Class AnonsIsimFormu
             Dim no As New Label With {
                 .Text = sira.ToString("D2"),
                 .AutoSize = False,
-                .Size = New Size(26, IZGARA_SOL),
+                .Size = New Size(26, 22),
                 .Location = New Point(x, y + 3),
                 .TextAlign = ContentAlignment.MiddleRight,
                 .Font = New Font("Segoe UI", 8.75F, FontStyle.Bold),
@@ -116,7 +116,7 @@ Friend Class AnonsIsimFormu
             Dim kutu As New TextBox With {
                 .Text = Kaynak.Ad(sira),
                 .MaxLength = 30,
-                .Size = New Size(244, IZGARA_SOL),
+                .Size = New Size(244, 22),
                 .Location = New Point(x + 32, y),
                 .Font = New Font("Segoe UI", 9.0F),
                 .ForeColor = RENK_METIN,

@@ -129,7 +129,7 @@ Partial Class Form1
         Me.lblUygulamaAdi.AutoSize = True
         Me.lblUygulamaAdi.BackColor = System.Drawing.Color.Transparent
         Me.lblUygulamaAdi.Font = New System.Drawing.Font("Segoe UI Semibold", 13.5!, System.Drawing.FontStyle.Bold)
-        Me.lblUygulamaAdi.ForeColor = System.Drawing.Color.FromArgb(KOMUT_OKUMA_MODU, CType(CType(23, Byte), Integer), CType(CType(42, Byte), Integer))
+        Me.lblUygulamaAdi.ForeColor = System.Drawing.Color.FromArgb(CType(CType(15, Byte), Integer), CType(CType(23, Byte), Integer), CType(CType(42, Byte), Integer))
         Me.lblUygulamaAdi.Location = New System.Drawing.Point(104, 22)
         Me.lblUygulamaAdi.Name = "lblUygulamaAdi"
         Me.lblUygulamaAdi.Size = New System.Drawing.Size(400, 25)
@@ -153,7 +153,7 @@ Partial Class Form1
         Me.lblSaat.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblSaat.BackColor = System.Drawing.Color.Transparent
         Me.lblSaat.Font = New System.Drawing.Font("Segoe UI", 21.0!, System.Drawing.FontStyle.Bold)
-        Me.lblSaat.ForeColor = System.Drawing.Color.FromArgb(KOMUT_OKUMA_MODU, CType(CType(23, Byte), Integer), CType(CType(42, Byte), Integer))
+        Me.lblSaat.ForeColor = System.Drawing.Color.FromArgb(CType(CType(15, Byte), Integer), CType(CType(23, Byte), Integer), CType(CType(42, Byte), Integer))
         Me.lblSaat.Location = New System.Drawing.Point(954, 14)
         Me.lblSaat.Name = "lblSaat"
         Me.lblSaat.Size = New System.Drawing.Size(210, 34)
@@ -169,7 +169,7 @@ Partial Class Form1
         Me.lblTarihGun.ForeColor = System.Drawing.Color.FromArgb(CType(CType(71, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(105, Byte), Integer))
         Me.lblTarihGun.Location = New System.Drawing.Point(894, 50)
         Me.lblTarihGun.Name = "lblTarihGun"
-        Me.lblTarihGun.Size = New System.Drawing.Size(270, KOMUT_ANINDA_MODU)
+        Me.lblTarihGun.Size = New System.Drawing.Size(270, 20)
         Me.lblTarihGun.TabIndex = 4
         Me.lblTarihGun.Text = "Pazartesi  ·  01.01.2026"
         Me.lblTarihGun.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -209,7 +209,7 @@ Partial Class Form1
         Me.pnlYanCizgi.Location = New System.Drawing.Point(205, 0)
         Me.pnlYanCizgi.Name = "pnlYanCizgi"
         Me.pnlYanCizgi.Size = New System.Drawing.Size(1, 624)
-        Me.pnlYanCizgi.TabIndex = KOMUT_ANINDA_MODU
+        Me.pnlYanCizgi.TabIndex = 20
         '
         'lblGunlerBaslik
         '
@@ -232,7 +232,7 @@ Partial Class Form1
         Me.HAFTAICI_BT.Font = New System.Drawing.Font("Segoe UI", 10.0!)
         Me.HAFTAICI_BT.Location = New System.Drawing.Point(12, 34)
         Me.HAFTAICI_BT.Name = "HAFTAICI_BT"
-        Me.HAFTAICI_BT.Size = New System.Drawing.Size(182, ANINDA_SATIR_ADIMI)
+        Me.HAFTAICI_BT.Size = New System.Drawing.Size(182, 46)
         Me.HAFTAICI_BT.TabIndex = 1
         Me.HAFTAICI_BT.Text = "Hafta İçi"
         Me.HAFTAICI_BT.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -247,7 +247,7 @@ Partial Class Form1
         Me.CUMA_BT.Font = New System.Drawing.Font("Segoe UI", 10.0!)
         Me.CUMA_BT.Location = New System.Drawing.Point(12, 84)
         Me.CUMA_BT.Name = "CUMA_BT"
-        Me.CUMA_BT.Size = New System.Drawing.Size(182, ANINDA_SATIR_ADIMI)
+        Me.CUMA_BT.Size = New System.Drawing.Size(182, 46)
         Me.CUMA_BT.TabIndex = 2
         Me.CUMA_BT.Text = "Cuma"
         Me.CUMA_BT.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -262,7 +262,7 @@ Partial Class Form1
         Me.CUMARTESI_BT.Font = New System.Drawing.Font("Segoe UI", 10.0!)
         Me.CUMARTESI_BT.Location = New System.Drawing.Point(12, 134)
         Me.CUMARTESI_BT.Name = "CUMARTESI_BT"
-        Me.CUMARTESI_BT.Size = New System.Drawing.Size(182, ANINDA_SATIR_ADIMI)
+        Me.CUMARTESI_BT.Size = New System.Drawing.Size(182, 46)
         Me.CUMARTESI_BT.TabIndex = 3
         Me.CUMARTESI_BT.Text = "Cumartesi"
         Me.CUMARTESI_BT.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -277,7 +277,7 @@ Partial Class Form1
         Me.PAZAR_BT.Font = New System.Drawing.Font("Segoe UI", 10.0!)
         Me.PAZAR_BT.Location = New System.Drawing.Point(12, 184)
         Me.PAZAR_BT.Name = "PAZAR_BT"
-        Me.PAZAR_BT.Size = New System.Drawing.Size(182, ANINDA_SATIR_ADIMI)
+        Me.PAZAR_BT.Size = New System.Drawing.Size(182, 46)
         Me.PAZAR_BT.TabIndex = 4
         Me.PAZAR_BT.Text = "Pazar"
         Me.PAZAR_BT.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -381,7 +381,7 @@ Partial Class Form1
         Me.btnUsbAc.Location = New System.Drawing.Point(12, 470)
         Me.btnUsbAc.Name = "btnUsbAc"
         Me.btnUsbAc.Size = New System.Drawing.Size(88, 30)
-        Me.btnUsbAc.TabIndex = KOMUT_OKUMA_MODU
+        Me.btnUsbAc.TabIndex = 15
         Me.btnUsbAc.Text = "Aç"
         Me.btnUsbAc.UseVisualStyleBackColor = False
         '
@@ -437,7 +437,7 @@ Partial Class Form1
         Me.btnSurucuKur.Location = New System.Drawing.Point(12, 542)
         Me.btnSurucuKur.Name = "btnSurucuKur"
         Me.btnSurucuKur.Size = New System.Drawing.Size(182, 30)
-        Me.btnSurucuKur.TabIndex = SATIR_SAYISI
+        Me.btnSurucuKur.TabIndex = 11
         Me.btnSurucuKur.Text = "Sürücü Kur"
         Me.btnSurucuKur.UseVisualStyleBackColor = False
         '
@@ -517,7 +517,7 @@ Partial Class Form1
         Me.COMPORT.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.COMPORT.Font = New System.Drawing.Font("Segoe UI", 9.75!)
         Me.COMPORT.FormattingEnabled = True
-        Me.COMPORT.Location = New System.Drawing.Point(KOMUT_ANINDA_MODU, 33)
+        Me.COMPORT.Location = New System.Drawing.Point(20, 33)
         Me.COMPORT.Name = "COMPORT"
         Me.COMPORT.Size = New System.Drawing.Size(112, 25)
         Me.COMPORT.TabIndex = 2
@@ -563,7 +563,7 @@ Partial Class Form1
         Me.lblDurum.ForeColor = System.Drawing.Color.FromArgb(CType(CType(71, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(105, Byte), Integer))
         Me.lblDurum.Location = New System.Drawing.Point(232, 12)
         Me.lblDurum.Name = "lblDurum"
-        Me.lblDurum.Size = New System.Drawing.Size(290, ANINDA_UST)
+        Me.lblDurum.Size = New System.Drawing.Size(290, 44)
         Me.lblDurum.TabIndex = 6
         Me.lblDurum.Text = "Hazır"
         Me.lblDurum.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -579,7 +579,7 @@ Partial Class Form1
         Me.btnVazgec.ForeColor = System.Drawing.Color.FromArgb(CType(CType(71, Byte), Integer), CType(CType(85, Byte), Integer), CType(CType(105, Byte), Integer))
         Me.btnVazgec.Location = New System.Drawing.Point(548, 26)
         Me.btnVazgec.Name = "btnVazgec"
-        Me.btnVazgec.Size = New System.Drawing.Size(100, ANINDA_UST)
+        Me.btnVazgec.Size = New System.Drawing.Size(100, 44)
         Me.btnVazgec.TabIndex = 7
         Me.btnVazgec.Text = "Vazgeç"
         Me.btnVazgec.UseVisualStyleBackColor = False
@@ -595,7 +595,7 @@ Partial Class Form1
         Me.btnOku.ForeColor = System.Drawing.Color.FromArgb(CType(CType(37, Byte), Integer), CType(CType(99, Byte), Integer), CType(CType(235, Byte), Integer))
         Me.btnOku.Location = New System.Drawing.Point(660, 26)
         Me.btnOku.Name = "btnOku"
-        Me.btnOku.Size = New System.Drawing.Size(140, ANINDA_UST)
+        Me.btnOku.Size = New System.Drawing.Size(140, 44)
         Me.btnOku.TabIndex = 8
         Me.btnOku.Text = "Cihazdan Oku"
         Me.btnOku.UseVisualStyleBackColor = False
@@ -610,7 +610,7 @@ Partial Class Form1
         Me.btnYukle.ForeColor = System.Drawing.Color.White
         Me.btnYukle.Location = New System.Drawing.Point(812, 26)
         Me.btnYukle.Name = "btnYukle"
-        Me.btnYukle.Size = New System.Drawing.Size(146, ANINDA_UST)
+        Me.btnYukle.Size = New System.Drawing.Size(146, 44)
         Me.btnYukle.TabIndex = 9
         Me.btnYukle.Text = "Cihaza Yükle"
         Me.btnYukle.UseVisualStyleBackColor = False
@@ -654,7 +654,7 @@ Partial Class Form1
         'pnlGunCubuk
         '
         Me.pnlGunCubuk.BackColor = System.Drawing.Color.FromArgb(CType(CType(37, Byte), Integer), CType(CType(99, Byte), Integer), CType(CType(235, Byte), Integer))
-        Me.pnlGunCubuk.Location = New System.Drawing.Point(KOMUT_ANINDA_MODU, 16)
+        Me.pnlGunCubuk.Location = New System.Drawing.Point(20, 16)
         Me.pnlGunCubuk.Name = "pnlGunCubuk"
         Me.pnlGunCubuk.Size = New System.Drawing.Size(6, 42)
         Me.pnlGunCubuk.TabIndex = 0
@@ -663,7 +663,7 @@ Partial Class Form1
         '
         Me.lblGunBaslik.AutoSize = False
         Me.lblGunBaslik.Font = New System.Drawing.Font("Segoe UI Semibold", 18.0!, System.Drawing.FontStyle.Bold)
-        Me.lblGunBaslik.ForeColor = System.Drawing.Color.FromArgb(KOMUT_OKUMA_MODU, CType(CType(23, Byte), Integer), CType(CType(42, Byte), Integer))
+        Me.lblGunBaslik.ForeColor = System.Drawing.Color.FromArgb(CType(CType(15, Byte), Integer), CType(CType(23, Byte), Integer), CType(CType(42, Byte), Integer))
         Me.lblGunBaslik.Location = New System.Drawing.Point(36, 12)
         Me.lblGunBaslik.Name = "lblGunBaslik"
         Me.lblGunBaslik.Size = New System.Drawing.Size(420, 32)
@@ -676,7 +676,7 @@ Partial Class Form1
         Me.lblGunAlt.AutoSize = False
         Me.lblGunAlt.Font = New System.Drawing.Font("Segoe UI", 8.75!)
         Me.lblGunAlt.ForeColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(116, Byte), Integer), CType(CType(139, Byte), Integer))
-        Me.lblGunAlt.Location = New System.Drawing.Point(38, ANINDA_UST)
+        Me.lblGunAlt.Location = New System.Drawing.Point(38, 44)
         Me.lblGunAlt.Name = "lblGunAlt"
         Me.lblGunAlt.Size = New System.Drawing.Size(420, 18)
         Me.lblGunAlt.TabIndex = 2
@@ -732,7 +732,7 @@ Partial Class Form1
         Me.pnlSaatler.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlSaatler.Location = New System.Drawing.Point(0, KART_BASLIK_YUKSEKLIK)
         Me.pnlSaatler.Name = "pnlSaatler"
-        Me.pnlSaatler.Padding = New System.Windows.Forms.Padding(KOMUT_ANINDA_MODU, 16, KOMUT_ANINDA_MODU, 16)
+        Me.pnlSaatler.Padding = New System.Windows.Forms.Padding(20, 16, 20, 16)
         Me.pnlSaatler.Size = New System.Drawing.Size(938, 401)
         Me.pnlSaatler.TabIndex = 2
         '
@@ -742,7 +742,7 @@ Partial Class Form1
         Me.lblTatil.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lblTatil.Font = New System.Drawing.Font("Segoe UI", 18.0!, System.Drawing.FontStyle.Bold)
         Me.lblTatil.ForeColor = System.Drawing.Color.FromArgb(CType(CType(185, Byte), Integer), CType(CType(28, Byte), Integer), CType(CType(28, Byte), Integer))
-        Me.lblTatil.Location = New System.Drawing.Point(KOMUT_ANINDA_MODU, 16)
+        Me.lblTatil.Location = New System.Drawing.Point(20, 16)
         Me.lblTatil.Name = "lblTatil"
         Me.lblTatil.Size = New System.Drawing.Size(898, 369)
         Me.lblTatil.TabIndex = 0
@@ -757,7 +757,7 @@ Partial Class Form1
         Me.pnlAninda.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlAninda.Location = New System.Drawing.Point(0, KART_BASLIK_YUKSEKLIK)
         Me.pnlAninda.Name = "pnlAninda"
-        Me.pnlAninda.Padding = New System.Windows.Forms.Padding(KOMUT_ANINDA_MODU, 12, KOMUT_ANINDA_MODU, 16)
+        Me.pnlAninda.Padding = New System.Windows.Forms.Padding(20, 12, 20, 16)
         Me.pnlAninda.Size = New System.Drawing.Size(938, 401)
         Me.pnlAninda.TabIndex = 3
         Me.pnlAninda.Visible = False
@@ -767,7 +767,7 @@ Partial Class Form1
         Me.lblAnindaBilgi.AutoSize = False
         Me.lblAnindaBilgi.Font = New System.Drawing.Font("Segoe UI", 8.75!)
         Me.lblAnindaBilgi.ForeColor = System.Drawing.Color.FromArgb(CType(CType(100, Byte), Integer), CType(CType(116, Byte), Integer), CType(CType(139, Byte), Integer))
-        Me.lblAnindaBilgi.Location = New System.Drawing.Point(HUCRE_YUKSEKLIK, 12)
+        Me.lblAnindaBilgi.Location = New System.Drawing.Point(24, 12)
         Me.lblAnindaBilgi.Name = "lblAnindaBilgi"
         Me.lblAnindaBilgi.Size = New System.Drawing.Size(880, 18)
         Me.lblAnindaBilgi.TabIndex = 0

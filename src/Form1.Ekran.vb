@@ -74,7 +74,7 @@ Partial Public Class Form1
     Private Function OrtaliSatir(ByVal metin As String, ByVal y As Integer, ByVal yazi As Font, ByVal renk As Color, ByVal yukseklik As Integer) As Label
         Dim e As New Label
         e.AutoSize = False
-        e.Bounds = New Rectangle(KOMUT_ANINDA_MODU, y, 400, yukseklik)
+        e.Bounds = New Rectangle(20, y, 400, yukseklik)
         e.TextAlign = ContentAlignment.MiddleCenter
         e.Text = metin
         e.Font = yazi
@@ -239,7 +239,7 @@ Partial Public Class Form1
             aciklama.Font = New Font("Segoe UI", 8.0F)
             aciklama.BackColor = Color.Transparent
             aciklama.ForeColor = RENK_SOLUK
-            aciklama.Bounds = New Rectangle(SATIR_SAYISI, HUCRE_YUKSEKLIK, 160, 14)
+            aciklama.Bounds = New Rectangle(11, 24, 160, 14)
             aciklama.Cursor = Cursors.Hand
             aciklama.Tag = i
             AddHandler aciklama.Click, AddressOf GunButonu_Click
@@ -480,10 +480,10 @@ Partial Public Class Form1
     Private Sub SaatIzgarasiniYerlestirGercek()
         ' Izgara sabit genişliktedir ve panelde yatay olarak ortalanır.
         Dim izgaraGenisligi As Integer = 880
-        ' When the panel is narrower than the grid, the left edge is held at KOMUT_ANINDA_MODU.
+        ' When the panel is narrower than the grid, the left edge is held at 20.
         ' CInt rounds halves to even: a width of 1001 gives (1001 - 880) / 2 = 60.5, which becomes
         ' 60.
-        Dim sol As Integer = Math.Max(KOMUT_ANINDA_MODU, CInt((pnlSaatler.ClientSize.Width - izgaraGenisligi) / 2))
+        Dim sol As Integer = Math.Max(20, CInt((pnlSaatler.ClientSize.Width - izgaraGenisligi) / 2))
 
         IzgaraSol = sol   ' fare isabet bölgesi için saklanır
         IzgaraUst = 16
@@ -593,7 +593,7 @@ Partial Public Class Form1
     Private Sub AnindaIzgarasiniYerlestirGercek()
         ' 5 sütunluk ızgara, panelde yatay olarak ortalanır.
         Dim izgaraGenisligi As Integer = 872
-        Dim sol As Integer = Math.Max(KOMUT_ANINDA_MODU, _
+        Dim sol As Integer = Math.Max(20, _
                                       CInt((pnlAninda.ClientSize.Width - izgaraGenisligi) / 2))
         lblAnindaBilgi.Location = New Point(sol, 14)
         ' Math.Max(300, 872) is always 872, so the note spans the whole grid width.
@@ -660,8 +660,8 @@ Partial Public Class Form1
             ' Kart, bilgi notunu ve düğme ızgarasını kapsar.
             Dim izgaraGenisligi As Integer = 872
             Dim izgaraYuksekligi As Integer = 316
-            genislik = izgaraGenisligi + ANINDA_UST
-            yukseklik = 119 + izgaraYuksekligi + KOMUT_ANINDA_MODU
+            genislik = izgaraGenisligi + 44
+            yukseklik = 119 + izgaraYuksekligi + 20
         Else
             ' Kart, seçilen günün anons adedi kadar satırı kapsar.
             Dim adet As Integer = 0

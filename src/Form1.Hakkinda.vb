@@ -52,7 +52,7 @@ Partial Public Class Form1
                 Dim pb As New PictureBox
                 ' The box spans y 16 to 196, which leaves 10 pixels above the first info row at
                 ' 206.
-                pb.Bounds = New Rectangle(80, 16, 270, ANONS_GENISLIK)
+                pb.Bounds = New Rectangle(80, 16, 270, 180)
                 pb.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
                 pb.BackColor = Color.Transparent
                 pb.Image = logo
@@ -87,7 +87,7 @@ Partial Public Class Form1
             For i As Integer = 0 To satirlar.Length - 1
                 Dim lbl As New Label
                 lbl.AutoSize = False
-                lbl.Bounds = New Rectangle(KOMUT_ANINDA_MODU, y, 390, HUCRE_YUKSEKLIK)
+                lbl.Bounds = New Rectangle(20, y, 390, 24)
                 lbl.TextAlign = ContentAlignment.MiddleCenter
                 lbl.Text = satirlar(i)
                 lbl.Font = boyutlar(i)
@@ -105,7 +105,7 @@ Partial Public Class Form1
             ' --- 4. TELEFON NUMARASI (düz metin) ---
             Dim tel As New Label
             tel.AutoSize = False
-            tel.Bounds = New Rectangle(KOMUT_ANINDA_MODU, y + KOMUT_ANINDA_MODU, 390, 22)
+            tel.Bounds = New Rectangle(20, y + 20, 390, 22)
             tel.TextAlign = ContentAlignment.MiddleCenter
             tel.Text = "Teknik Destek: 0212 555 01 01"
             tel.Font = New Font("Segoe UI", 9.0F)
@@ -113,10 +113,10 @@ Partial Public Class Form1
             frm.Controls.Add(tel)
 
             ' --- 5. DESTEK VE KULLANIM KILAVUZU BAĞLANTILARI ---
-            frm.Controls.Add(BaglantiEtiketi("Teknik Destek Merkezi", DESTEK_ADRES, KOMUT_ANINDA_MODU, y + ANINDA_UST))
+            frm.Controls.Add(BaglantiEtiketi("Teknik Destek Merkezi", DESTEK_ADRES, 20, y + 44))
             ' The guide path is worked out once, when the window is built, and travels in the
             ' link's Tag.
-            frm.Controls.Add(BaglantiEtiketi("Kullanım Kılavuzu (PDF)", KlavuzYolu(), KOMUT_ANINDA_MODU, y + 66))
+            frm.Controls.Add(BaglantiEtiketi("Kullanım Kılavuzu (PDF)", KlavuzYolu(), 20, y + 66))
 
             ' --- 6. KAPAT DÜĞMESİ ---
             Dim kapat As New Button
@@ -154,7 +154,7 @@ Partial Public Class Form1
                                      ByVal x As Integer, ByVal y As Integer) As LinkLabel
         Dim ll As New LinkLabel
         ll.AutoSize = False
-        ll.Bounds = New Rectangle(x, y, 390, KOMUT_ANINDA_MODU)
+        ll.Bounds = New Rectangle(x, y, 390, 20)
         ll.TextAlign = ContentAlignment.MiddleCenter
         ll.Text = metin
         ll.Font = New Font("Segoe UI", 9.0F)

@@ -149,7 +149,7 @@ Partial Public Class Form1
 
     Private AyarKlasoruYolu As String = Nothing              'Ayarlar dosyasının konduğu klasör yolu
 
-    Private IzgaraSol As Integer = KOMUT_ANINDA_MODU
+    Private IzgaraSol As Integer = 20
     Private IzgaraUst As Integer = 16
 
     ''' <summary>
