@@ -190,7 +190,7 @@ Partial Public Class Form1
         cboAnonsAdet.Items.Clear()
         ' Items run from "00" to "32", so SelectedIndex equals the announcement count. Other code
         ' reads SelectedIndex as the count and clamps it to 0–32.
-        For n As Integer = 0 To 32
+        For n As Integer = 0 To MAX_ANONS_ADET
             cboAnonsAdet.Items.Add(n.ToString("D2"))
         Next
         cboAnonsAdet.SelectedIndex = 0
@@ -208,7 +208,7 @@ Partial Public Class Form1
         GunButonlari(2) = CUMARTESI_BT
         GunButonlari(3) = PAZAR_BT
 
-        For i As Integer = 0 To 3
+        For i As Integer = 0 To GUN_SAYISI - 1
             Dim dugme As Button = GunButonlari(i)
             ' GunButonu_Click reads the group index back from Tag with CInt.
             dugme.Tag = i
@@ -363,12 +363,12 @@ Partial Public Class Form1
     ' =========================================================================
     Private Sub SaatKutulariniOlustur()
         pnlSaatler.SuspendLayout()
-        For s As Integer = 1 To 32
+        For s As Integer = 1 To MAX_ANONS_ADET
             ' Sıra numarası etiketleri
             Dim etiket As New Label
             etiket.Text = s.ToString("D2")
             etiket.AutoSize = False
-            etiket.Size = New Size(32, HUCRE_YUKSEKLIK)
+            etiket.Size = New Size(SIRA_GENISLIK, HUCRE_YUKSEKLIK)
             etiket.TextAlign = ContentAlignment.MiddleCenter
             etiket.BorderStyle = BorderStyle.FixedSingle
             etiket.BackColor = RENK_SIRA_ZEMIN
@@ -438,12 +438,12 @@ Partial Public Class Form1
 
         ' There are 34 entries, numbered 0 to 33. A combo item's index is the same number that was
         ' passed to BaytIcinEtiket for it.
-        Dim [set](0 To 33) As Object
-        For i As Integer = 0 To 33
-            [set](i) = Isimler.BaytIcinEtiket(i, -1)
+        Dim [set](0 To AnonsListesi.ANONS_SAYISI - 1) As Object
+        For i As Integer = 0 To AnonsListesi.ANONS_SAYISI - 1
+            [set](i) = Isimler.BaytIcinEtiket(i, PROGRAM_ANONS_BAYT_FARKI)
         Next
 
-        For s As Integer = 1 To 32
+        For s As Integer = 1 To MAX_ANONS_ADET
             Dim c As ComboBox = AnonsKutulari(s)
             ' The index is read before Clear, because clearing the items drops the selection to
             ' -1.
@@ -490,21 +490,20 @@ Partial Public Class Form1
 
         pnlSaatler.SuspendLayout()
         ' 3 sütun: 0 = sol, 1 = orta, 2 = sağ
-        For sutun As Integer = 0 To 2
-            For satir As Integer = 0 To 10
-                ' The inner loop places 11 rows per column. The numbering stays continuous only
-                ' while SATIR_SAYISI equals that row count. With 11 rows, the columns hold 1–11,
-                ' 12–22 and 23–32, and the s <= 32 check leaves the last slot of the third column
-                ' empty.
+        For sutun As Integer = 0 To SUTUN_SAYISI - 1
+            For satir As Integer = 0 To SATIR_SAYISI - 1
+                ' The inner loop places SATIR_SAYISI rows per column. With 11 rows, the columns hold
+                ' 1–11, 12–22 and 23–32, and the s <= MAX_ANONS_ADET check leaves the last slot of
+                ' the third column empty.
                 Dim s As Integer = sutun * SATIR_SAYISI + satir + 1
-                If s <= 32 Then
-                    Dim x As Integer = sol + sutun * 300
-                    Dim y As Integer = IzgaraUst + satir * 32
+                If s <= MAX_ANONS_ADET Then
+                    Dim x As Integer = sol + sutun * SUTUN_ADIMI
+                    Dim y As Integer = IzgaraUst + satir * SATIR_ADIMI
                     SiraEtiketleri(s).Location = New Point(x, y)
                     ' The time box starts one pixel inside the 32-pixel number label, so their two
                     ' borders overlap into a single line.
-                    SaatKutulari(s).Location = New Point(x + 32 - 1, y)
-                    AnonsKutulari(s).Location = New Point(x + 32 + SAAT_GENISLIK, y)
+                    SaatKutulari(s).Location = New Point(x + SIRA_GENISLIK - 1, y)
+                    AnonsKutulari(s).Location = New Point(x + SIRA_GENISLIK + SAAT_GENISLIK, y)
                 End If
             Next
         Next
@@ -518,7 +517,7 @@ Partial Public Class Form1
         If SaatKutulari(1) Is Nothing Then Return
         ' Only rows 1 up to the selected count are shown. A SelectedIndex of -1 is clamped to 0,
         ' and nothing is painted.
-        Dim gorunur As Integer = Kirp(cboAnonsAdet.SelectedIndex, 0, 32)
+        Dim gorunur As Integer = Kirp(cboAnonsAdet.SelectedIndex, 0, MAX_ANONS_ADET)
         If gorunur = 0 Then Return
         ' Odaktaki satır görünürse vurgula
         If OdakSira >= 1 AndAlso OdakSira <= gorunur Then
@@ -554,7 +553,7 @@ Partial Public Class Form1
         pnlAninda.Controls.Add(lblAnindaBilgi)
 
         ' Buttons are numbered 1 to 34, so index 0 of AnindaDugmeleri is left empty.
-        For a As Integer = 1 To 34  ' 34 anons
+        For a As Integer = 1 To AnonsListesi.ANONS_SAYISI
             Dim dugme As New Button
             dugme.FlatStyle = FlatStyle.Flat
             dugme.FlatAppearance.BorderSize = 1
@@ -600,11 +599,11 @@ Partial Public Class Form1
         lblAnindaBilgi.Size = New Size(Math.Max(300, izgaraGenisligi), 18)
 
         pnlAninda.SuspendLayout()
-        For a As Integer = 1 To 34
+        For a As Integer = 1 To AnonsListesi.ANONS_SAYISI
             ' Buttons fill rows left to right, five per row. For example, button 34 goes to row 6,
             ' column 3, so the last of the 7 rows holds only 31 to 34.
-            Dim satir As Integer = (a - 1) \ 5
-            Dim sutun As Integer = (a - 1) Mod 5
+            Dim satir As Integer = (a - 1) \ ANINDA_SUTUN
+            Dim sutun As Integer = (a - 1) Mod ANINDA_SUTUN
             AnindaDugmeleri(a).Location = New Point(sol + sutun * ANINDA_SUTUN_ADIMI, _
                                                     ANINDA_UST + satir * ANINDA_SATIR_ADIMI)
         Next
@@ -618,7 +617,7 @@ Partial Public Class Form1
     ' Düğme metinlerini mevcut anons isimleriyle yenile
 
     Private Sub AnindaDugmeleriniTazele()
-        For a As Integer = 1 To 34
+        For a As Integer = 1 To AnonsListesi.ANONS_SAYISI
             If AnindaDugmeleri(a) Is Nothing Then Continue For
             AnindaDugmeleri(a).Text = a.ToString("D2") & vbCrLf & Isimler(a)
         Next
@@ -666,14 +665,14 @@ Partial Public Class Form1
             ' Kart, seçilen günün anons adedi kadar satırı kapsar.
             Dim adet As Integer = 0
             ' Before the combo is filled it has no items, and the count is treated as 0.
-            If cboAnonsAdet.Items.Count > 0 Then adet = Kirp(cboAnonsAdet.SelectedIndex, 0, 32)
+            If cboAnonsAdet.Items.Count > 0 Then adet = Kirp(cboAnonsAdet.SelectedIndex, 0, MAX_ANONS_ADET)
             ' VB's / operator here divides as Double. For example, a count of 12 gives
             ' Ceiling(1.09) = 2 columns, and 32 gives 3 columns. A count of 0 is still given one
             ' column.
-            Dim sutun As Integer = Math.Max(1, Math.Min(3, CInt(Math.Ceiling(adet / 11))))
+            Dim sutun As Integer = Math.Max(1, Math.Min(SUTUN_SAYISI, CInt(Math.Ceiling(adet / SATIR_SAYISI))))
             Dim satir As Integer = Math.Max(1, Math.Min(adet, SATIR_SAYISI))
-            Dim izgaraGenisligi As Integer = (sutun - 1) * 300 + HUCRE_GENISLIK
-            Dim izgaraYuksekligi As Integer = (satir - 1) * 32 + HUCRE_YUKSEKLIK
+            Dim izgaraGenisligi As Integer = (sutun - 1) * SUTUN_ADIMI + HUCRE_GENISLIK
+            Dim izgaraYuksekligi As Integer = (satir - 1) * SATIR_ADIMI + HUCRE_YUKSEKLIK
             genislik = Math.Max(660, izgaraGenisligi + 48)
             yukseklik = KART_BASLIK_YUKSEKLIK + izgaraYuksekligi + 34
             ' With no announcements, this fixed height replaces the computed one.

@@ -137,10 +137,10 @@ Partial Public Class Form1
     Private AnonsKutulari(MAX_ANONS_ADET) As ComboBox        'anons seçiciler
     Private SiraEtiketleri(MAX_ANONS_ADET) As Label          'sıra etiketleri
     ''' <summary>
-    ''' The upper bound is MAX_ANONS_ADET + 2, so there are 35 buttons, indices 0 to 34. That equals
-    ''' ANINDA_SUTUN * ANINDA_SATIR (5 * 7), so every button gets one grid cell.
+    ''' The upper bound is AnonsListesi.ANONS_SAYISI, so there are 35 buttons, indices 0 to 34. That
+    ''' equals ANINDA_SUTUN * ANINDA_SATIR (5 * 7), so every button gets one grid cell.
     ''' </summary>
-    Private AnindaDugmeleri(MAX_ANONS_ADET + 2) As Button    'anında anons düğmeleri
+    Private AnindaDugmeleri(AnonsListesi.ANONS_SAYISI) As Button    'anında anons düğmeleri
 
     Private GuncellemeSuruyor As Boolean = False             'arayüz doldururken, yazmayı engelle  
     Private Kirli As Boolean = False

@@ -160,7 +160,7 @@ Friend Class GunSecimFormu
     ''' </summary>
     Private Function KisaAnonsAdi(ByVal bayt As Integer) As String
         Dim idx As Integer = bayt + 1
-        If Isimler Is Nothing OrElse idx < 1 OrElse idx > 34 Then
+        If Isimler Is Nothing OrElse idx < 1 OrElse idx > AnonsListesi.ANONS_SAYISI Then
             Return "(" & bayt.ToString("D2") & ")"
         End If
         Dim ad As String = Isimler(idx)
