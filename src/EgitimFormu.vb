@@ -333,22 +333,22 @@ Friend Class EgitimFormu
         ' For Adim = 2 this shows "Adım 3 / 11"; the count follows the length of Adimlar.
         lblAdimBilgi.Text = "Adım " & (Adim + 1).ToString() & " / " & Adimlar.Length.ToString()
 
-        Dim metinControl As String = Adimlar(Adim)(1)
+        Dim govdeMetni As String = Adimlar(Adim)(1)
         Dim uyariCumlesi As String = ""
         ' Only the first marker is used. Everything after it, including any further marker,
         ' becomes the warning line. Everything before it stays in the body.
-        Dim imlecKonumu As Integer = metinControl.IndexOf(UYARI_ISARETI)
-        If imlecKonumu >= 0 Then
-            uyariCumlesi = metinControl.Substring(imlecKonumu + UYARI_ISARETI.Length)
-            metinControl = metinControl.Substring(0, imlecKonumu)
+        Dim isaretKonumu As Integer = govdeMetni.IndexOf(UYARI_ISARETI)
+        If isaretKonumu >= 0 Then
+            uyariCumlesi = govdeMetni.Substring(isaretKonumu + UYARI_ISARETI.Length)
+            govdeMetni = govdeMetni.Substring(0, isaretKonumu)
         End If
-        lblMetin.Text = metinControl
+        lblMetin.Text = govdeMetni
         lblUyari.Text = uyariCumlesi
         ' The warning label is shown only when the body has text after the marker.
         lblUyari.Visible = (uyariCumlesi <> "")
         If lblUyari.Visible Then
             ' Uyarı satırını, ana metin kaç satır tutarsa onun hemen altına koy.
-            Dim olculen As Size = TextRenderer.MeasureText(metinControl, lblMetin.Font,
+            Dim olculen As Size = TextRenderer.MeasureText(govdeMetni, lblMetin.Font,
                 New Size(lblMetin.Width, 2000), TextFormatFlags.WordBreak)
             ' On step 9, say, the body text ends a few lines before the 328 px label does. The
             ' warning is placed at the body label's top plus the measured text height, so it sits

@@ -72,14 +72,14 @@ Partial Public Class Form1
     End Function
 
     Private Function OrtaliSatir(ByVal metin As String, ByVal y As Integer, ByVal yazi As Font, ByVal renk As Color, ByVal yukseklik As Integer) As Label
-        Dim e As New Label
-        e.AutoSize = False
-        e.Bounds = New Rectangle(20, y, 400, yukseklik)
-        e.TextAlign = ContentAlignment.MiddleCenter
-        e.Text = metin
-        e.Font = yazi
-        e.ForeColor = renk
-        Return e
+        Dim etiket As New Label
+        etiket.AutoSize = False
+        etiket.Bounds = New Rectangle(20, y, 400, yukseklik)
+        etiket.TextAlign = ContentAlignment.MiddleCenter
+        etiket.Text = metin
+        etiket.Font = yazi
+        etiket.ForeColor = renk
+        Return etiket
     End Function
 
     ' =========================================================================
@@ -130,13 +130,13 @@ Partial Public Class Form1
         If IslemSuruyor Then
             ' The second button (No) is the default, so pressing Enter does not close the form
             ' during a transfer.
-            Dim c As DialogResult = MessageBox.Show(Me, _
+            Dim cevap As DialogResult = MessageBox.Show(Me, _
                 "Cihaz ile veri alışverişi sürüyor." & vbCrLf & vbCrLf & _
                 "Şimdi kapatırsanız cihaz hafızası yarım kalabilir." & vbCrLf & _
                 "Yine de kapatılsın mı?", "İşlem Sürüyor", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
             ' In a single-line If, both statements after Then run only when the answer is not Yes.
             ' Any other answer keeps the form open.
-            If c <> DialogResult.Yes Then e.Cancel = True : Return
+            If cevap <> DialogResult.Yes Then e.Cancel = True : Return
         End If
 
         ' Kapanmadan önce ekrandaki son değişiklikleri aktif gruba aktar
@@ -433,14 +433,14 @@ Partial Public Class Form1
         ' The earlier value of GuncellemeSuruyor is kept and restored at the end, rather than set
         ' to False. This way a caller that already raised the flag still has it raised afterwards.
         ' Clear and the reselect below both raise SelectedIndexChanged while the flag is True.
-        Dim o As Boolean = GuncellemeSuruyor
+        Dim eskiDurum As Boolean = GuncellemeSuruyor
         GuncellemeSuruyor = True
 
         ' There are 34 entries, numbered 0 to 33. A combo item's index is the same number that was
         ' passed to BaytIcinEtiket for it.
-        Dim [set](0 To AnonsListesi.ANONS_SAYISI - 1) As Object
+        Dim etiketler(0 To AnonsListesi.ANONS_SAYISI - 1) As Object
         For i As Integer = 0 To AnonsListesi.ANONS_SAYISI - 1
-            [set](i) = Isimler.BaytIcinEtiket(i, PROGRAM_ANONS_BAYT_FARKI)
+            etiketler(i) = Isimler.BaytIcinEtiket(i, PROGRAM_ANONS_BAYT_FARKI)
         Next
 
         For s As Integer = 1 To MAX_ANONS_ADET
@@ -450,7 +450,7 @@ Partial Public Class Form1
             Dim secimi As Integer = c.SelectedIndex
             c.BeginUpdate()
             c.Items.Clear()
-            c.Items.AddRange([set])
+            c.Items.AddRange(etiketler)
             c.EndUpdate()
             ' Varsa aynı seçimi koru, değilse ilk elemana dön
             If secimi >= 0 AndAlso secimi < c.Items.Count Then
@@ -460,7 +460,7 @@ Partial Public Class Form1
             End If
         Next
 
-        GuncellemeSuruyor = o
+        GuncellemeSuruyor = eskiDurum
     End Sub
 
     Private Sub SaatIzgarasiniYerlestir()
@@ -522,12 +522,12 @@ Partial Public Class Form1
         ' Odaktaki satır görünürse vurgula
         If OdakSira >= 1 AndAlso OdakSira <= gorunur Then
 
-            Dim sl As Label = SiraEtiketleri(OdakSira)
-            Dim am As ComboBox = AnonsKutulari(OdakSira)
-            If sl Is Nothing OrElse am Is Nothing Then Exit Sub
+            Dim etiket As Label = SiraEtiketleri(OdakSira)
+            Dim kutu As ComboBox = AnonsKutulari(OdakSira)
+            If etiket Is Nothing OrElse kutu Is Nothing Then Exit Sub
 
             ' Aktif satırın zeminini ve çerçevesini çiz
-            Dim dis As New Rectangle(sl.Left - 4, sl.Top - 4, am.Right - sl.Left + 8, 32)
+            Dim dis As New Rectangle(etiket.Left - 4, etiket.Top - 4, kutu.Right - etiket.Left + 8, 32)
             Using dolgu As New SolidBrush(RENK_SATIR_ODAK)
                 e.Graphics.FillRectangle(dolgu, dis)
             End Using
@@ -732,7 +732,7 @@ Partial Public Class Form1
         Dim gun As GunAyar = Gunler(g)
 
         ' Ekran doldurulurken değişiklik olayları "kaydedilmedi" saymasın
-        Dim o As Boolean = GuncellemeSuruyor
+        Dim eskiDurum As Boolean = GuncellemeSuruyor
         GuncellemeSuruyor = True
         cboAnonsAdet.SelectedIndex = Kirp(gun.AnonsAdet, 0, MAX_ANONS_ADET)
         For s As Integer = 1 To MAX_ANONS_ADET
@@ -740,7 +740,7 @@ Partial Public Class Form1
             SaatKutulari(s).BackColor = Color.White
             AnonsKutulari(s).SelectedIndex = Kirp(gun.Anons(s), 0, AnonsListesi.ANONS_SAYISI - 1)
         Next
-        GuncellemeSuruyor = o
+        GuncellemeSuruyor = eskiDurum
 
         lblGunBaslik.Text = gun.Ad
         lblGunAlt.Text = gun.Aciklama

@@ -69,7 +69,7 @@ Partial Public Class Form1
             }
             ' The text, font and colour arrays are matched by index and must all have the same
             ' length (4).
-            Dim boyutlar() As Font = New Font() _
+            Dim yaziTipleri() As Font = New Font() _
             { _
               New Font("Segoe UI Semibold", 12.0F, FontStyle.Bold), _
               New Font("Segoe UI", 9.0F, FontStyle.Regular), _
@@ -90,7 +90,7 @@ Partial Public Class Form1
                 lbl.Bounds = New Rectangle(20, y, 390, 24)
                 lbl.TextAlign = ContentAlignment.MiddleCenter
                 lbl.Text = satirlar(i)
-                lbl.Font = boyutlar(i)
+                lbl.Font = yaziTipleri(i)
                 lbl.ForeColor = renkler(i)
                 frm.Controls.Add(lbl)
                 y += 26
@@ -186,16 +186,16 @@ Partial Public Class Form1
         Dim adres As String = CType(ctl.Tag, String)
         ' The message boxes are owned by the About window, not the main form, so they stay on top
         ' of the open dialog.
-        Dim ana As Form = TryCast(ctl.TopLevelControl, Form)
+        Dim pencere As Form = TryCast(ctl.TopLevelControl, Form)
         ' Any address starting with "http", in any letter case, counts as a web address (this
         ' covers https). Every other string is treated as a file path.
-        Dim metinAdres As Boolean = adres.StartsWith("http", StringComparison.OrdinalIgnoreCase)
+        Dim webAdresi As Boolean = adres.StartsWith("http", StringComparison.OrdinalIgnoreCase)
         ' Only file paths are checked for existence. A missing guide shows a warning and returns
         ' without calling Process.Start.
-        If Not metinAdres AndAlso Not System.IO.File.Exists(adres) Then
+        If Not webAdresi AndAlso Not System.IO.File.Exists(adres) Then
             Dim baslik As String = "Kullanım Kılavuzu"
             MessageBox.Show( _
-                ana, _
+                pencere, _
                 "Kullanım kılavuzu bulunamadı:" & vbCrLf & vbCrLf & adres & vbCrLf & vbCrLf & _
                     "Programın yanındaki KLAVUZ klasörünün silinmediğinden emin olun.", _
                 baslik, _
@@ -208,16 +208,16 @@ Partial Public Class Form1
             ' shown as a message instead.
             Process.Start(adres)
         Catch ex As Exception
-            Dim baslik As String = If(metinAdres, "Bağlantı", "Kullanım Kılavuzu")
+            Dim baslik As String = If(webAdresi, "Bağlantı", "Kullanım Kılavuzu")
             Dim iletiMetni As String
-            If metinAdres Then
+            If webAdresi Then
                 iletiMetni = "Bağlantı açılamadı:" & vbCrLf & vbCrLf & adres
             Else
                 iletiMetni = "Kılavuz açılamadı:" & vbCrLf & vbCrLf & adres & vbCrLf & vbCrLf & _
                             "Bilgisayarda PDF okuyucu kurulu olmayabilir."
             End If
             MessageBox.Show( _
-                ana, _
+                pencere, _
                 iletiMetni, _
                 baslik, _
                 MessageBoxButtons.OK, _

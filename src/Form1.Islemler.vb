@@ -492,15 +492,15 @@ Partial Public Class Form1
     Private Function KaynakYolu(ByVal altYol As String) As String
         ' Önce kaynak klasörü altındaki yol, sonra program klasörünün kökü denenir.
         ' İkisi de yoksa kaynak klasörü altındaki yol döndürülür.
-        Dim siteYol As String = System.IO.Path.Combine(System.IO.Path.Combine(Application.StartupPath, KAYNAK_KLASOR), altYol)
-        If System.IO.File.Exists(siteYol) OrElse System.IO.Directory.Exists(siteYol) Then
-            Return siteYol
+        Dim kaynakYol As String = System.IO.Path.Combine(System.IO.Path.Combine(Application.StartupPath, KAYNAK_KLASOR), altYol)
+        If System.IO.File.Exists(kaynakYol) OrElse System.IO.Directory.Exists(kaynakYol) Then
+            Return kaynakYol
         End If
         Dim kokYol As String = System.IO.Path.Combine(Application.StartupPath, altYol)
         If System.IO.File.Exists(kokYol) OrElse System.IO.Directory.Exists(kokYol) Then
             Return kokYol
         End If
-        Return siteYol
+        Return kaynakYol
     End Function
 #End Region
 

@@ -159,11 +159,11 @@ Friend Class GunSecimFormu
     ''' two-digit code in brackets; for example, 5 becomes "(05)".
     ''' </summary>
     Private Function KisaAnonsAdi(ByVal bayt As Integer) As String
-        Dim idx As Integer = bayt + 1
-        If Isimler Is Nothing OrElse idx < 1 OrElse idx > AnonsListesi.ANONS_SAYISI Then
+        Dim sira As Integer = bayt + 1
+        If Isimler Is Nothing OrElse sira < 1 OrElse sira > AnonsListesi.ANONS_SAYISI Then
             Return "(" & bayt.ToString("D2") & ")"
         End If
-        Dim ad As String = Isimler(idx)
+        Dim ad As String = Isimler(sira)
         ' Names longer than 12 characters are cut to 11 plus an ellipsis, so the result is at most
         ' 12 characters long.
         If ad.Length > 12 Then ad = ad.Substring(0, 11) & "…"
