@@ -40,7 +40,7 @@ Friend Class AnonsIsimFormu
             For sira As Integer = 1 To AnonsListesi.ANONS_SAYISI
                 yeni(sira) = Kutular(sira).Text
             Next
-            Sonuc = yeni
+            Return yeni
         End Get
     End Property
 

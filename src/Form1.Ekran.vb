@@ -595,8 +595,8 @@ Partial Public Class Form1
         Dim sol As Integer = Math.Max(20, _
                                       CInt((pnlAninda.ClientSize.Width - izgaraGenisligi) / 2))
         lblAnindaBilgi.Location = New Point(sol, 14)
-        ' Math.Max(300, 872) is always 872, so the note spans the whole grid width.
-        lblAnindaBilgi.Size = New Size(Math.Max(300, izgaraGenisligi), 18)
+        ' The note spans the whole grid width.
+        lblAnindaBilgi.Size = New Size(izgaraGenisligi, 18)
 
         pnlAninda.SuspendLayout()
         For a As Integer = 1 To AnonsListesi.ANONS_SAYISI

@@ -7,11 +7,6 @@ Partial Public Class Form1
     '================================================================
     '  HAKKINDA PENCERESİ
     '================================================================
-    ' Destek ve Kullanım Kılavuzu adresleri
-
-    ' Hakkında penceresinin renkleri
-
-    ' Sabit boyutlar
 
     Private Sub btnHakkinda_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHakkinda.Click
         HakkindaGoster()
@@ -193,12 +188,11 @@ Partial Public Class Form1
         ' Only file paths are checked for existence. A missing guide shows a warning and returns
         ' without calling Process.Start.
         If Not webAdresi AndAlso Not System.IO.File.Exists(adres) Then
-            Dim baslik As String = "Kullanım Kılavuzu"
             MessageBox.Show( _
                 pencere, _
                 "Kullanım kılavuzu bulunamadı:" & vbCrLf & vbCrLf & adres & vbCrLf & vbCrLf & _
                     "Programın yanındaki KLAVUZ klasörünün silinmediğinden emin olun.", _
-                baslik, _
+                "Kullanım Kılavuzu", _
                 MessageBoxButtons.OK, _
                 MessageBoxIcon.Exclamation)
             Return

@@ -1,7 +1,3 @@
-Imports System.Threading
-Imports System.Threading.Thread
-Imports System.Globalization.TextInfo
-Imports System.IO.Ports
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
