@@ -133,8 +133,9 @@ Partial Public Class Form1
     Private AnonsKutulari(MAX_ANONS_ADET) As ComboBox        'anons seçiciler
     Private SiraEtiketleri(MAX_ANONS_ADET) As Label          'sıra etiketleri
     ''' <summary>
-    ''' The upper bound is AnonsListesi.ANONS_SAYISI, so there are 35 buttons, indices 0 to 34. That
-    ''' equals ANINDA_SUTUN * ANINDA_SATIR (5 * 7), so every button gets one grid cell.
+    ''' The upper bound is AnonsListesi.ANONS_SAYISI, so buttons 1 to 34 use indices 1 to 34 and
+    ''' index 0 stays empty. ANINDA_SUTUN * ANINDA_SATIR (5 * 7) is 35, so every button gets one grid
+    ''' cell.
     ''' </summary>
     Private AnindaDugmeleri(AnonsListesi.ANONS_SAYISI) As Button    'anında anons düğmeleri
 
